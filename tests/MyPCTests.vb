@@ -1,5 +1,3 @@
-Imports System.Net.NetworkInformation
-
 Public Class MyPCTests
     Private ReadOnly PC As New MyPC()
 
