@@ -15,11 +15,11 @@ Public Class DataVerify
     Public Shared Function FormatSaUpNumb(ByVal strNum As String, ByRef outResult As String) As Boolean
         If SaUpNumbCheck(strNum) = False Then Return False
 
-        If strNum.Length = 12 Then
+        If strNum Like "###-##-#####" Then
             outResult = strNum
         Else
             Dim baseNum As String
-            baseNum = strNum.Replace("-", "")
+            baseNum = Trim(strNum).Replace("-", "")
             outResult = baseNum.Substring(0, 3) & "-" & baseNum.Substring(3, 2) & "-" & baseNum.Substring(5)
 
         End If
@@ -38,11 +38,11 @@ Public Class DataVerify
     Public Shared Function FormatJuMinNumb(ByVal strNum As String, ByRef outResult As String) As Boolean
         If JuMinNumbCheck(strNum) = False Then Return False
 
-        If strNum.Length = 14 Then
+        If strNum Like "######-#######" Then
             outResult = strNum
         Else
             Dim baseNum As String
-            baseNum = strNum.Replace("-", "")
+            baseNum = Trim(strNum).Replace("-", "")
             outResult = baseNum.Substring(0, 6) & "-" & baseNum.Substring(6)
         End If
 
@@ -65,7 +65,7 @@ Public Class DataVerify
 
         Dim l As Integer
         Dim TelNo As String
-        If Not IsNumeric(strNum) Then
+        If Not Regex.IsMatch(strNum, "^[0-9]+$") Then
             TelNo = ""
             For l = 0 To strNum.Length - 1
                 If IsNumeric(strNum.Substring(l, 1)) Then TelNo = TelNo & strNum.Substring(l, 1)
@@ -78,7 +78,7 @@ Public Class DataVerify
 
 
         Dim nLen As Integer
-        If TelNo.StartsWith("02") Then
+        If TelNo.StartsWith("02") AndAlso TelNo.Length >= 7 Then
             '서울 02
             nLen = 2
         ElseIf TelNo.StartsWith("0") AndAlso TelNo.Length >= 9 Then
@@ -213,7 +213,7 @@ Public Class DataVerify
         strNum = Trim(strNum)
 
         '사업자등록번호 통과여부 체크
-        If Len(strNum) <> 10 Then
+        If Len(strNum) <> 10 OrElse Not IsNumeric(strNum) Then
             retVal = False
         Else
             dnb = Val(Mid(strNum, 1, 1)) * 1
