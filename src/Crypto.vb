@@ -25,9 +25,7 @@ Public Class Crypto
         cryptStream.FlushFinalBlock()
         writer.Flush()
 
-        Dim encrypted_text As String = System.Convert.ToBase64String(memStream.GetBuffer(), 0, CInt(memStream.Length))
-
-        Return encrypted_text
+        Return System.Convert.ToBase64String(memStream.GetBuffer(), 0, CInt(memStream.Length))
     End Function
 
     ''' <summary>
@@ -48,8 +46,7 @@ Public Class Crypto
         Dim reader As New StreamReader(cryptStream)
 
         Try
-            Dim Values As String = reader.ReadToEnd()
-            Return Values
+            Return reader.ReadToEnd()
         Catch ex As Exception
             Return ""
         End Try

@@ -175,13 +175,11 @@ Public Class DataVerify
         If Len(IDNo) <> 13 Then Return False
 
         '하이픈(-)은 제거한 숫자열에 대해.... 
-        Dim nid As String = IDNo
-
-        If Not IsNumeric(nid) Then Return False
+        If Not IsNumeric(IDNo) Then Return False
 
 
         For i = 1 To 12
-            num = num + Val(Mid(nid, i, 1)) * Val(Mid("234567892345", i, 1))
+            num = num + Val(Mid(IDNo, i, 1)) * Val(Mid("234567892345", i, 1))
         Next i
         num = 11 - (num Mod 11)
         If num = 10 Then
@@ -189,7 +187,7 @@ Public Class DataVerify
         ElseIf num = 11 Then
             num = 1
         End If
-        valid = (Val(Mid(nid, 13, 1)) = num)
+        valid = (Val(Mid(IDNo, 13, 1)) = num)
 
         Return valid
     End Function

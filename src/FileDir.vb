@@ -63,11 +63,8 @@ Public Class FileDir
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function GetFileVersion(ByVal sFilePath As String) As String
-        Dim myFileVersion As String
         Try
-            Dim myFileVersionInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(sFilePath)
-            myFileVersion = myFileVersionInfo.FileVersion
-            Return myFileVersion
+            Return FileVersionInfo.GetVersionInfo(sFilePath).FileVersion
         Catch ex As Exception
             Return ""
         End Try

@@ -82,7 +82,6 @@ Public Class MyPC
 
         query = New ObjectQuery("select * FROM Win32_NetworkAdapterConfiguration")
         searcher = New ManagementObjectSearcher(query)
-        Dim outResult As String = String.Empty
         mymac = String.Empty
 
         For Each m In searcher.Get()

@@ -22,11 +22,7 @@ Public Module modCommon
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub GoRemoteAS()
-
-
-        Dim sWebURL As String
-        sWebURL = "http://www.vendor.example/support.php"
-        GoWebPage(sWebURL, "원격지원서비스를 실행하시겠습니까?")
+        GoWebPage("http://www.vendor.example/support.php", "원격지원서비스를 실행하시겠습니까?")
     End Sub
 
     ''' <summary>
