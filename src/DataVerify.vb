@@ -224,7 +224,7 @@ Public Class DataVerify
             dnb = dnb + Val(Mid(strNum, 8, 1)) * 3
 
             rdnb = Val(Mid(strNum, 9, 1)) * 5
-            dnb = dnb + Int(rdnb / 10) + Int(rdnb Mod 10)
+            dnb = dnb + Int(rdnb / 10) + rdnb Mod 10
             dnb = dnb + Val(Mid(strNum, 10, 1))
 
             If dnb Mod 10 = 0 Then
