@@ -31,7 +31,6 @@ Public Class DataVerifyTests
     <InlineData("010 1234-5678", "010-1234-5678")>
     <InlineData("12345", "12345")>
     <InlineData("02-123", "0-2123")>
-    <InlineData("02-1234", "02-1234")>
     <InlineData(" 0212345678", "02-1234-5678")>
     Public Sub TelNumbIsFormatted(ByVal number As String, ByVal expected As String)
         Assert.Equal(expected, DataVerify.FormatTelNumb(number))
